@@ -69,7 +69,7 @@ Public Class MTELTCP
         Else
             clientSocket.Close()
             If Not IsNothing(networkStream) Then networkStream.Close()
-            clientSocket = Nothing
+            clientSocket = New TcpClient()
             AL.AddAuditLog("CloseConnection: Closing connection to PageDirect")
         End If
     End Sub

@@ -35,6 +35,8 @@ Public Module FormHost
                     failure = ex
                 Finally
                     watcher.Dispose()
+                    Dim window = SyneVia.My.MyProject.Forms.m_Form1
+                    If window IsNot Nothing AndAlso Not window.IsDisposed Then window.Close()
                     SyneVia.My.MyProject.Forms.Form1 = Nothing
                 End Try
             End Sub)

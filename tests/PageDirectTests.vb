@@ -1,0 +1,39 @@
+Imports System.Configuration
+
+''' <summary>Job 23: the link to PageDirect.</summary>
+Public Class PageDirectTests
+    <Fact>
+    Public Sub Link_ConnectsAfterLoginSendsQueuedPacketAndClosesWithTheWindow()
+        Run(Sub()
+                ' Only server 2 listens, so the program has to move on from the others.
+                Using server As New PageDirectServer(ConfigurationManager.AppSettings("PageDirectPort_2"))
+                    Dim link = Form.TCPMTEL3
+                    Assert.False(link.SendPacket("MDSE|UPDATE|GROUP|7"))
+                    Form.tmrConnection.Interval = 100
+                    LoginTests.LogIn()
+                    WaitFor(Function() server.Packets.Contains("MDSE|UPDATE|GROUP|7"))
+                    Assert.Equal("WDOG", server.Packets(0))
+                    WaitFor(Function() Form.Text.Contains("Connected to PageDirect"))
+                    Assert.Contains("Expires in", Form.Text)
+                    Form.Close()
+                    Assert.False(link.IsConnection())
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Link_AfterTheServerDropsQueuesThePacketAndSendsItOnceBackUp()
+        Run(Sub()
+                Dim port = ConfigurationManager.AppSettings("PageDirectPort_2")
+                Dim link = Form.TCPMTEL3
+                Using server As New PageDirectServer(port)
+                    LoginTests.LogIn()
+                    WaitFor(Function() server.Packets.Contains("WDOG"))
+                End Using
+                WaitFor(Function() Not link.SendPacket("MDSE|UPDATE|GROUP|3"))
+                Using server As New PageDirectServer(port)
+                    WaitFor(Function() server.Packets.Contains("MDSE|UPDATE|GROUP|3"))
+                End Using
+            End Sub)
+    End Sub
+End Class
