@@ -53,7 +53,7 @@ Public Module FormHost
             Application.DoEvents()
             Thread.Sleep(20)
         End While
-        Assert.True(condition(), "timed out")
+        Assert.True(condition(), "timed out" & String.Join(" | ", Messages))
     End Sub
 
     ''' <summary>Brings the button's tab to the front, as an operator would, and clicks it.</summary>
@@ -65,6 +65,35 @@ Public Module FormHost
         End While
         button.PerformClick()
     End Sub
+
+    ''' <summary>Clicks a box or list, which have no PerformClick.</summary>
+    Public Sub ClickOn(control As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Two groups, the first with two of the three users as members.</summary>
+    Public Sub AddGroupsAndUsers()
+        Sql("INSERT INTO dbo.CYVATRAGroup (GPUID, GPUID_Alias, GroupName, GroupType, Region, IsEnabled, CAD_Verified, Activation, Special_Information) VALUES " &
+            "('G-100', '100', 'Alpha Fire', 'Fire', 'North', true, false, true, 'Gate code 1234'), " &
+            "('G-200', '200', 'Bravo Rescue', 'Rescue', 'South', false, true, false, '')")
+        Sql("INSERT INTO dbo.CYVATRAUser (PagerID, Description, Region, Network, Vehicle) VALUES " &
+            "('1001', 'Ann Smith', 'North', 'Vodafone', NULL), ('1002', 'Bob Jones', 'South', 'Telstra', 'Truck 2'), " &
+            "('1003', 'Cat Brown', 'North', 'Vodafone', NULL)")
+        Sql("INSERT INTO dbo.CYVATRAGroupMembers (GPSQLID, PagerID) VALUES (1, '1001'), (1, '1002')")
+    End Sub
+
+    ''' <summary>Logs in with the PageDirect stand-in listening on server 1 and waits for the link.</summary>
+    Public Function LogInConnected() As PageDirectServer
+        Dim server As New PageDirectServer(ConfigurationManager.AppSettings("PageDirectPort_1"))
+        LoginTests.LogIn()
+        WaitFor(Function() Form.TCPMTEL3.IsConnection())
+        Return server
+    End Function
+
+    ''' <summary>The audit log file, as the program names it, in the working directory.</summary>
+    Public Function LogFile() As String
+        Return IO.File.ReadAllText("c:\Logs\CYVATRAEditorAudit.log")
+    End Function
 
     Public Function Sql(text As String) As Integer
         Dim count As Integer
