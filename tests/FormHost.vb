@@ -58,12 +58,15 @@ Public Module FormHost
 
     ''' <summary>Brings the button's tab to the front, as an operator would, and clicks it.</summary>
     Public Sub Press(button As Button)
-        Dim control As Control = button
+        ShowTab(button)
+        button.PerformClick()
+    End Sub
+
+    Public Sub ShowTab(control As Control)
         While control IsNot Nothing
             If TypeOf control Is TabPage Then DirectCast(control.Parent, TabControl).SelectedTab = DirectCast(control, TabPage)
             control = control.Parent
         End While
-        button.PerformClick()
     End Sub
 
     ''' <summary>Clicks a box or list, which have no PerformClick.</summary>
