@@ -1638,7 +1638,6 @@ Partial Class Form1
         Me.btnGetAllGroups.TabIndex = 5
         Me.btnGetAllGroups.Text = "Get All"
         Me.btnGetAllGroups.UseVisualStyleBackColor = True
-        Me.btnGetAllGroups.Visible = False
         '
         'btnConnect
         '

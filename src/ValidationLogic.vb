@@ -160,6 +160,7 @@ Public Class ValidationLogic
     ''' </summary>
     Public Sub GetAllGroupsGUID(rsdata As ADODB.Recordset)
         Dim TM As Form1 = Form1
+        ReadAllSettings()
         'CHECK IF SQL CONNECTION IS OPEN
         If MasterCon.State = 0 Then
             ConnectDBLocal()

@@ -93,9 +93,12 @@ Public Module FormHost
         Return server
     End Function
 
-    ''' <summary>The audit log file, as the program names it, in the working directory.</summary>
-    Public Function LogFile() As String
-        Return IO.File.ReadAllText("c:\Logs\CYVATRAEditorAudit.log")
+    ''' <summary>What the action adds to the audit log file, which the program names c:\Logs\CYVATRAEditorAudit.log.</summary>
+    Public Function LogWrittenBy(action As Action) As String
+        Const file = "c:\Logs\CYVATRAEditorAudit.log"
+        Dim before = IO.File.ReadAllText(file).Length
+        action()
+        Return IO.File.ReadAllText(file).Substring(before)
     End Function
 
     Public Function Sql(text As String) As Integer

@@ -47,6 +47,9 @@ Public Class GroupMembershipTests
                 Assert.Empty(Form.lbGDevice.Items)
                 Assert.Equal("", Form.txbRegion.Text)
                 Assert.Equal("Other Operator", LockedBy("G-100"))
+                Form.Close()
+                Assert.True(IsDBNull(LockedBy("G-200")))
+                Assert.Equal("Other Operator", LockedBy("G-100"))
             End Sub)
     End Sub
 
@@ -110,12 +113,12 @@ Public Class GroupMembershipTests
                 Press(Form.btnSinfoMember)
                 Assert.True(Form.txbInfoMember.Visible)
                 Assert.Equal("Special Information", Form.lbNameMembers.Text)
-                Press(Form.btnPrintGroup)
+                Dim logged = LogWrittenBy(Sub() Press(Form.btnPrintGroup))
                 Assert.Equal(4, Form.TabControl1.SelectedIndex)
                 Dim printed = "Group: " & vbTab & "Alpha Fire" & vbCrLf & "Group GUID: " & vbTab & "G-100" & vbCrLf &
                     vbTab & vbTab & "Member: " & vbTab & "Ann Smith" & vbTab & "'1001"
                 Assert.Contains(printed, Form.txbPrint.Text)
-                Assert.Contains(printed, LogFile())
+                Assert.Contains(printed, logged)
                 Press(Form.btnClearPrint)
                 Assert.Equal("", Form.txbPrint.Text)
             End Sub)

@@ -68,7 +68,7 @@ Public Class MaintenanceTests
                 Form.txbOldUserName.Text = "o"
                 WaitFor(Function() Form.lbNewMemberDescript.Items.Count = 2)
                 Settle()
-                Form.lbNewMemberDescript.SelectedIndex = 1
+                Form.lbNewMemberDescript.SelectedIndex = Form.lbNewMemberDescript.FindString("1003")
                 ClickOn(Form.lbNewMemberDescript)
                 Assert.Equal("Cat Brown", Form.txbNewUserName.Text)
                 Assert.False(Form.txbNewUserDevice.Enabled)
