@@ -34,10 +34,10 @@ Public Module FormHost
                 Catch ex As Exception
                     failure = ex
                 Finally
-                    watcher.Dispose()
                     Dim window = SyneVia.My.MyProject.Forms.m_Form1
                     If window IsNot Nothing AndAlso Not window.IsDisposed Then window.Close()
                     SyneVia.My.MyProject.Forms.Form1 = Nothing
+                    watcher.Dispose()
                 End Try
             End Sub)
         worker.SetApartmentState(ApartmentState.STA)
@@ -53,7 +53,7 @@ Public Module FormHost
             Application.DoEvents()
             Thread.Sleep(20)
         End While
-        Assert.True(condition(), "timed out" & String.Join(" | ", Messages))
+        Assert.True(condition(), "timed out; messages: " & String.Join(" | ", Messages))
     End Sub
 
     ''' <summary>Brings the button's tab to the front, as an operator would, and clicks it.</summary>
