@@ -4,6 +4,18 @@ Public Class MaintenanceTests
         WaitFor(Function() Not Form.tmrProcess.Enabled)
     End Sub
 
+    Private Shared Sub FindAnnSmith()
+        Form.txbOldUserDevice.Text = "1001"
+        WaitFor(Function() Form.txbNewUserName.Text = "Ann Smith")
+        Settle()
+    End Sub
+
+    Private Shared Sub FindBobsNumber()
+        Form.txbOldNumber.Text = "1002"
+        WaitFor(Function() Form.txbMaintName.Text = "Bob Jones")
+        Settle()
+    End Sub
+
     Private Shared Function UserRow(device As String) As String
         Return String.Join(",", Column("SELECT Description || ' ' || Region || ' ' || Network AS v FROM dbo.CYVATRAUser WHERE PagerID = '" & device & "'", "v"))
     End Function
@@ -30,9 +42,7 @@ Public Class MaintenanceTests
         Run(Sub()
                 AddGroupsAndUsers()
                 Using server = LogInConnected()
-                    Form.txbOldNumber.Text = "1002"
-                    WaitFor(Function() Form.txbMaintName.Text = "Bob Jones")
-                    Settle()
+                    FindBobsNumber()
                     Assert.Equal({"Alpha Fire"}, Form.lbMainGroup.Items.Cast(Of String)())
                     Form.txbNewNumber.Text = "2002"
                     Press(Form.btnChange)
@@ -48,9 +58,7 @@ Public Class MaintenanceTests
         Run(Sub()
                 AddGroupsAndUsers()
                 LoginTests.LogIn()
-                Form.txbOldNumber.Text = "1002"
-                WaitFor(Function() Form.txbMaintName.Text = "Bob Jones")
-                Settle()
+                FindBobsNumber()
                 For Each number In {"", "1001"}
                     Form.txbNewNumber.Text = number
                     Press(Form.btnChange)
@@ -100,9 +108,7 @@ Public Class MaintenanceTests
         Run(Sub()
                 AddGroupsAndUsers()
                 LoginTests.LogIn()
-                Form.txbOldUserDevice.Text = "1001"
-                WaitFor(Function() Form.txbNewUserName.Text = "Ann Smith")
-                Settle()
+                FindAnnSmith()
                 Form.cmbNewUserRegion.Text = "Nowhere"
                 Press(Form.btnChangeRegionUser)
                 Assert.Equal("North", Form.txbNewUserRegion.Text)
@@ -128,9 +134,7 @@ Public Class MaintenanceTests
         Run(Sub()
                 AddGroupsAndUsers()
                 LoginTests.LogIn()
-                Form.txbOldUserDevice.Text = "1001"
-                WaitFor(Function() Form.txbNewUserName.Text = "Ann Smith")
-                Settle()
+                FindAnnSmith()
                 Press(Form.btnNewUserUpdate)
                 Assert.Contains("Update: no fields were changed.", Form.txbNewUpdateUser.Text)
                 Form.txbNewUserName.Text = "Ann Smythe"
@@ -150,9 +154,7 @@ Public Class MaintenanceTests
                 AddGroupsAndUsers()
                 Sql("INSERT INTO dbo.CYVATRAGroupMembers (GPSQLID, PagerID) VALUES (2, '1001')")
                 LoginTests.LogIn()
-                Form.txbOldUserDevice.Text = "1001"
-                WaitFor(Function() Form.txbNewUserName.Text = "Ann Smith")
-                Settle()
+                FindAnnSmith()
                 Press(Form.cmdDelete)
                 Assert.Equal("", UserRow("1001"))
                 Assert.Equal({"1002"}, Column("SELECT PagerID FROM dbo.CYVATRAGroupMembers", "PagerID"))
