@@ -5,6 +5,14 @@ Public Class GroupEditTests
                                        "FROM dbo.CYVATRAGroup WHERE GPUID = '" & guid & "'", "v"))
     End Function
 
+    ''' <summary>Picks both from their combos and copies them with their Change buttons.</summary>
+    Private Shared Sub ChooseRegionAndType(region As String, type As String)
+        Form.cmbNewGroup.Text = region
+        Press(Form.btnGetAllGroup)
+        Form.cmbGroupType.Text = type
+        Press(Form.btnChangeType)
+    End Sub
+
     Private Shared Sub FindAlphaFire()
         ShowTab(Form.txbSearchGroupName)
         Form.txbSearchGroupName.Text = "Alpha"
@@ -36,10 +44,7 @@ Public Class GroupEditTests
                     Press(Form.btnClearGroup)
                     Form.txbNewgroupName.Text = "Charlie Ambulance"
                     Form.txbNewGroupGUID.Text = "G-300"
-                    Form.cmbNewGroup.Text = "East"
-                    Press(Form.btnGetAllGroup)
-                    Form.cmbGroupType.Text = "Ambulance"
-                    Press(Form.btnChangeType)
+                    ChooseRegionAndType("East", "Ambulance")
                     Form.chkEnabledNewgroup.Checked = True
                     Press(Form.btnNewGroup)
                     Assert.Equal("Charlie Ambulance East Ambulance t f f  Ann Operator", GroupRow("G-300"))
@@ -77,10 +82,7 @@ Public Class GroupEditTests
                 Using server = LogInConnected()
                     FindAlphaFire()
                     Form.txbNewgroupName.Text = "Alpha Fire 2"
-                    Form.cmbNewGroup.Text = "South"
-                    Press(Form.btnGetAllGroup)
-                    Form.cmbGroupType.Text = "Rescue"
-                    Press(Form.btnChangeType)
+                    ChooseRegionAndType("South", "Rescue")
                     Form.chkEnabledNewgroup.Checked = False
                     Form.chkCADNewGroup.Checked = True
                     Form.chkActivation.Checked = False
