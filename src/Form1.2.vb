@@ -243,6 +243,7 @@ Partial Public Class Form1
         Dim toolTipDisplay As New ToolTip()
         txbInfoMember.Visible = Not txbInfoMember.Visible
         If txbInfoMember.Visible Then
+            txbInfoMember.BringToFront()
             btnSinfoMember.BackColor = SystemColors.HighlightText
             btnSinfoMember.ForeColor = Color.Red
             lbNameMembers.Text = "Special Information"

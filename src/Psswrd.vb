@@ -197,7 +197,6 @@ ExitSub:
             .lbConfirmPassword.Visible = True
             .txbNewPassword.Text = ""
             .txbConfirmPassword.Text = ""
-            .txbPassword.Text = ""
 
             .btnNewPassword.Visible = False
             .btnLock.Visible = False

@@ -128,6 +128,21 @@ Public Class LoginTests
     End Sub
 
     <Fact>
+    Public Sub ChangePassword_RefusesTheOldPassword()
+        Run(Sub()
+                LogIn()
+                Press(Form.btnNewPassword)
+                Form.txbNewPassword.Text = Password
+                Form.txbConfirmPassword.Text = Password
+                Form.btnSubmit.PerformClick()
+                Assert.Equal({"Must use a new password"}, Messages)
+                Assert.Equal(New SyneVia.SecureSystem().EncryptStringPP(Password),
+                             Value("SELECT CurrentPassword FROM dbo.CYVATRAAccounts", "CurrentPassword"))
+                Assert.True(IsDBNull(Value("SELECT DT_PasswordSet FROM dbo.CYVATRAAccounts", "DT_PasswordSet")))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ValidatePassword_NamesTheFirstMissingRule()
         Dim check As New SyneVia.Psswrd
         Assert.Equal(0, check.ValidatePassword("Ab1!#"))
