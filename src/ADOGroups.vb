@@ -194,6 +194,7 @@ Public Class ADOGroups
                             .lbLOCK.Visible = True
                         End If
                     End If
+                    grpdevicers.Close()
 
                 Catch ex As Exception
                     MsgBox("there was a problem printing the dataset" & vbCrLf & vbCrLf & ex.Message)
@@ -1061,7 +1062,7 @@ Public Class ADOGroups
                     .btnAdd.Visible = False
                 End If
 
-                Counter = CInt(Counter = 1)
+                Counter = Counter + 1
                 rs2Data.MoveNext()
 
             End While
@@ -1105,7 +1106,7 @@ Public Class ADOGroups
                     rs2Data.Close()
 
                 Catch ex As Exception
-
+                    MsgBox("there was a problem printing the dataset" & vbCrLf & vbCrLf & ex.Message)
                 End Try
 
             End If
@@ -1540,6 +1541,7 @@ Public Class ADOGroups
                     Else
                         GetGMSQLIDfromUser = -1
                     End If
+                    grpdevicers.Close()
 
 
                 Catch ex As Exception
@@ -1634,6 +1636,7 @@ Public Class ADOGroups
                     Else
                         GetUserfromDevice = ""
                     End If
+                    grpdevicers.Close()
 
                 Catch ex As Exception
                     MsgBox("there was a problem printing the dataset" & vbCrLf & vbCrLf & ex.Message)
@@ -1727,6 +1730,7 @@ Public Class ADOGroups
                         rSDevicers.Close()
 
                     Else
+                        rSDevicers.Close()
                         SetSearchUser(True)
                     End If
 
@@ -2088,6 +2092,7 @@ Public Class ADOGroups
                     rSDevicers.Open(RS_Query, MasterCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
 
                     PrintLogStg = "Name" & vbTab & "CallSign" & vbTab & "Region" & vbTab & "Type" & vbTab & "Member" & vbTab & "Device" & vbCrLf
+                    SWF.WriteToFile(PrintLogStg)
                     While rSDevicers.EOF = False
 
                         PrintLogStg = ""
@@ -2113,6 +2118,8 @@ Public Class ADOGroups
                     End While
 
                     rSDevicers.Close()
+                    ' Each group was loaded into the shared member lists, so the open group's members go back.
+                    If GPSQLID > 0 Then RefreshMembersOnlyGroupfromGUID() Else ClearGroupMembership()
 
                 Catch ex As Exception
                     MsgBox("GetSortedGroup: there was a problem printing the dataset" & vbCrLf & vbCrLf & ex.Message)
@@ -2246,7 +2253,7 @@ Public Class ADOGroups
                     rSDevicers.Close()
 
                 Catch ex As Exception
-
+                    MsgBox("there was a problem printing the dataset" & vbCrLf & vbCrLf & ex.Message)
                 End Try
             End If
 
@@ -2636,6 +2643,7 @@ Public Class ADOGroups
 
                 Catch ex As Exception
                     ConnectDB = False
+                    AL.AddAuditLog("Failed to open database connection " & ex.Message)
                 End Try
 
             Else

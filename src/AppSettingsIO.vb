@@ -22,11 +22,11 @@ Public Class AppSettingsIO
         Dim mainForm As Form = Form1
         ' Get the AppSettings section.
         Dim configSettings As System.Collections.Specialized.NameValueCollection
-        configSettings = System.Configuration.ConfigurationManager.AppSettings
-
-        Dim appSettingsSection As Object = System.Configuration.ConfigurationManager.GetSection("Configuration")
 
         Try
+            configSettings = System.Configuration.ConfigurationManager.AppSettings
+
+            Dim appSettingsSection As Object = System.Configuration.ConfigurationManager.GetSection("Configuration")
 
             Dim RegionTypeStg As String = ""
 

@@ -54,14 +54,13 @@ Partial Public Class Form1
         If ADOGroups.Debug = Nothing Then
             PasswrdCheck.LockEditor()
             clrW02.Visible = False
-            ' This connects through the local MTELTCP made above. The status and the timer ticks
-            ' use TCPMTEL3.
-            TCP.StartConnection()
+            ' This connects through TCPMTEL3, the link that the status and the timer ticks use.
+            TCPMTEL3.StartConnection()
         Else
             If ADOGroups.Debug = "False" Then
                 PasswrdCheck.LockEditor()
                 clrW02.Visible = False
-                TCP.StartConnection()
+                TCPMTEL3.StartConnection()
             Else
                 ' Any other Debug value skips the lock and the TCP start and shows the reset
                 ' button.

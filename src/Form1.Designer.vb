@@ -1780,7 +1780,7 @@ Partial Class Form1
         Me.txbConfirmPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txbConfirmPassword.Size = New System.Drawing.Size(229, 32)
         Me.txbConfirmPassword.TabIndex = 11
-        Me.txbConfirmPassword.Text = "Pa$$!#Word59"
+        Me.txbConfirmPassword.Text = ""
         Me.txbConfirmPassword.Visible = False
         '
         'txbNewPassword
@@ -1790,7 +1790,7 @@ Partial Class Form1
         Me.txbNewPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txbNewPassword.Size = New System.Drawing.Size(229, 32)
         Me.txbNewPassword.TabIndex = 10
-        Me.txbNewPassword.Text = "Pa$$!#Word59"
+        Me.txbNewPassword.Text = ""
         Me.txbNewPassword.Visible = False
         '
         'btnLock
@@ -1837,7 +1837,7 @@ Partial Class Form1
         Me.txbPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txbPassword.Size = New System.Drawing.Size(229, 32)
         Me.txbPassword.TabIndex = 5
-        Me.txbPassword.Text = "Pa$$!#Word59"
+        Me.txbPassword.Text = ""
         '
         'tmrConnection
         '

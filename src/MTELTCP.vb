@@ -107,6 +107,9 @@ Public Class MTELTCP
                 If clientSocket.Connected = False Then
 
                     GetNextPort()
+                    ' A TcpClient that was connected once cannot connect again, so each try takes a new one.
+                    clientSocket.Close()
+                    clientSocket = New TcpClient()
                     clientSocket.Connect(IPStgCurrent, CInt(PortStgCurrent))
                     Form1.tmrTCP.Enabled = True
                     clientSocket.ReceiveTimeout = 2000
@@ -171,7 +174,7 @@ Public Class MTELTCP
         Try
             If IsConnection() Then
                 If networkStream.DataAvailable Then
-                    ii = networkStream.Read(bytesFrom, 0, clientSocket.ReceiveBufferSize)
+                    ii = networkStream.Read(bytesFrom, 0, bytesFrom.Length)
 
                     'convert bytes read to string
                     dataFromClient = ASCIIBytesToString(bytesFrom)
@@ -185,6 +188,8 @@ Public Class MTELTCP
                         Else
                             Dim PacketStg As String = GetPacket()
                             If InStr(RxBufferStg, ChrW(2)) = 0 Then RxBufferStg = ""
+                            ' A packet whose end has not arrived yet waits for the next read.
+                            If InStr(RxBufferStg, ChrW(3)) = 0 Then Exit Do
                         End If
                     Loop
                 End If
@@ -193,6 +198,7 @@ Public Class MTELTCP
 
 
         Catch ex As System.Exception
+            AL.AddAuditLog("Failed " & ex.Message)
         End Try
     End Sub
 
@@ -210,8 +216,8 @@ Public Class MTELTCP
             ETXLoc = InStr(RxBufferStg, ChrW(3))
             If ETXLoc > STXLoc - 1 Then
                 GetPacket = Mid(RxBufferStg, STXLoc + 1, ETXLoc - STXLoc - 1)
-                RxBufferStg = RSet(RxBufferStg, RxBufferStgLen - ETXLoc)
-            Else
+                RxBufferStg = Right(RxBufferStg, RxBufferStgLen - ETXLoc)
+            ElseIf ETXLoc > 0 Then
                 RxBufferStg = ""
             End If
 

@@ -311,11 +311,11 @@ Public Class Processkey
             ' An empty box means "leave unchanged", so a field cannot be blanked from this form.
             If .txbNewUserDevice.Text <> "" Then
                 If AdoGroups2.GetMemberListItem(0) <> .txbNewUserDevice.Text Then
-                    If AdoGroups2.ChangeUserDevice(.txbNewUserDevice.Text, .txbNewUserDevice.Text, "Description") Then
+                    If AdoGroups2.ChangeUserDevice(AdoGroups2.GetMemberListItem(0), .txbNewUserDevice.Text, "PagerID") Then
                         AL.AddAuditLog("Update [Device] was [" & AdoGroups2.GetMemberListItem(0) & "] now set to [" & .txbNewUserDevice.Text & "]")
                         AL.AddNewUpdateLog("Update User Device was successful")
                     Else
-                        AL.AddNewUpdateLog("FAILed to Update User Name")
+                        AL.AddNewUpdateLog("FAILed to Update User Device")
                     End If
 
                     changeruser = True

@@ -75,14 +75,18 @@ ExitSub:
 
                     If recordSetP.Fields("IsEnabled").Value = False Then
                         MsgBox("New User is not activated. Contact BRAVORIO Support")
+                        recordSetP.Close()
                         Exit Sub
                     End If
 
-                    If recordSetP.Fields("ForcePasswordChange").Value = True Then
+                    ' A stored password must be entered before it can be changed; a wrong one goes on
+                    ' to the ordinary refusal below.
+                    If recordSetP.Fields("ForcePasswordChange").Value = True AndAlso (IsDBNull(recordSetP.Fields("CurrentPassword").Value) OrElse recordSetP.Fields("CurrentPassword").Value = MS.EncryptStringPP(.txbPassword.Text)) Then
                         MsgBox("New User must change password")
                         ActivateNewpassword()
                         .txbPassword.Visible = False
                         .lbOldPassword.Visible = False
+                        recordSetP.Close()
                         Exit Sub
                     End If
 
@@ -91,6 +95,7 @@ ExitSub:
                         ActivateNewpassword()
                         .txbPassword.Visible = False
                         .lbOldPassword.Visible = False
+                        recordSetP.Close()
                         Exit Sub
                     End If
                     recordSetP.Close()

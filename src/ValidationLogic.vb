@@ -43,10 +43,10 @@ Public Class ValidationLogic
             End Try
             While rsdata2.EOF = False
                 If rsdata2.Fields("CNumber").Value <> "" Then
-                    ' A failure on one row is swallowed and the loop goes on to the next row.
+                    ' A failure on one row is written to the log file and the loop goes on to the next row.
                     Try
                         Dim Temp As String
-                        Temp = "F" & Right(rsdata2.Fields("Region").Value, 1)
+                        Temp = "F" & Right(rsdata2.Fields("Region").Value & "", 1)
                         SqlQuery = "UPDATE dbo.CYVATRAUser SET Description = ? WHERE (PagerID = ?)"
                         Dim UpdateCmd As New ADODB.Command
                         UpdateCmd.ActiveConnection = MasterCon
@@ -62,7 +62,7 @@ Public Class ValidationLogic
                             SWP.WriteToFile("Updated name to " & rsdata2.Fields("Owner").Value)
                         End If
                     Catch ex As Exception
-
+                        SWP.WriteToFile("FAILED to update name to " & rsdata2.Fields("Owner").Value & " " & ex.Message)
                     End Try
 
                 End If
@@ -113,6 +113,7 @@ Public Class ValidationLogic
                         MsgBox("there was a problem printing the dataset" & vbCrLf & vbCrLf & ex.Message)
                         ' A failed lookup ends the whole pass, and the remaining groups are not
                         ' processed.
+                        rsdataGroup.Close()
                         Exit Sub
                     End Try
                     ' Only aliases that exist in CYVATRAGroup are handled; with duplicate aliases the
@@ -136,6 +137,7 @@ Public Class ValidationLogic
                 End If
                 rsdataGroup.MoveNext()
             End While
+            rsdataGroup.Close()
         Else
 
         End If

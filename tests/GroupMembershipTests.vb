@@ -4,7 +4,7 @@ Public Class GroupMembershipTests
         Return Value("SELECT LockedBy FROM dbo.CYVATRAGroup WHERE GPUID = '" & guid & "'", "LockedBy")
     End Function
 
-    Private Shared Sub FindAlphaFire()
+    Friend Shared Sub FindAlphaFire()
         Form.txbGroupName.Text = "Alpha"
         WaitFor(Function() Form.lbGDevice.Items.Count = 2 AndAlso Not Form.tmrProcess.Enabled)
     End Sub

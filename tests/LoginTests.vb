@@ -31,6 +31,7 @@ Public Class LoginTests
                 Assert.Equal(5, Form.TabControl1.SelectedIndex)
                 Assert.False(Form.TabPage1.Enabled)
                 Assert.False(Form.clrW02.Visible)
+                Assert.Equal("", Form.txbPassword.Text)
             End Sub)
     End Sub
 
@@ -85,9 +86,12 @@ Public Class LoginTests
                 Assert.True(Form.txbNewPassword.Visible AndAlso Form.txbConfirmPassword.Visible)
                 Assert.False(Form.txbPassword.Visible)
                 Form.PasswrdCheck.ClearAllPasswordDisplay()
+                Submit("Eve Forced", "Wrong#1!x")
+                Assert.False(Form.txbNewPassword.Visible)
                 Submit("Eve Forced", Password)
                 Assert.True(Form.txbNewPassword.Visible)
                 Assert.Equal({"New User has not registered a password. Please enter new password",
+                              "Name is not registered or password is incorrect. Contact BRAVORIO Support",
                               "New User must change password"}, Messages)
                 Assert.False(SyneVia.Psswrd.LoggedIn)
             End Sub)

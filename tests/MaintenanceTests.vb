@@ -145,6 +145,14 @@ Public Class MaintenanceTests
                 Assert.Contains("Update User Name was successful", Form.txbNewUpdateUser.Text)
                 Assert.Contains("Update User Network was successful", Form.txbNewUpdateUser.Text)
                 Assert.Contains("Update [Name] was [Ann Smith] now set to [Ann Smythe]", Form.txbAudit.Text)
+                ' A wider search frees the device box; a new number there moves the user loaded last.
+                Form.txbOldUserDevice.Text = "100"
+                WaitFor(Function() Form.lbNewMemberDescript.Items.Count = 3)
+                Settle()
+                Form.txbNewUserDevice.Text = "1009"
+                Press(Form.btnNewUserUpdate)
+                Assert.Equal("Ann Smythe North Telstra", UserRow("1009"))
+                Assert.Equal("", UserRow("1001"))
             End Sub)
     End Sub
 

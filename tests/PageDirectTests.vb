@@ -36,4 +36,26 @@ Public Class PageDirectTests
                 End Using
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Link_KeepsAPacketSplitAcrossReadsUntilItsEndArrives()
+        Run(Sub()
+                SyneVia.MTELTCP.RxBufferStg = ""
+                Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, CInt(ConfigurationManager.AppSettings("PageDirectPort_1")))
+                listener.Start()
+                Try
+                    LoginTests.LogIn()
+                    WaitFor(Function() Form.TCPMTEL3.IsConnection())
+                    Using peer = listener.AcceptTcpClient()
+                        Dim send = Sub(packet As String) peer.GetStream().Write(Text.Encoding.ASCII.GetBytes(packet), 0, packet.Length)
+                        send(ChrW(2) & "ACK" & ChrW(3) & ChrW(2) & "WD")
+                        WaitFor(Function() SyneVia.MTELTCP.RxBufferStg = ChrW(2) & "WD")
+                        send("OG" & ChrW(3))
+                        WaitFor(Function() SyneVia.MTELTCP.RxBufferStg = "")
+                    End Using
+                Finally
+                    listener.Stop()
+                End Try
+            End Sub)
+    End Sub
 End Class
