@@ -34,7 +34,6 @@ Partial Public Class Form1
         Dim thisDate2 As DateTime = DateTime.Now     ' Create a new instance and assign it the current system date and time
         Dim elapsedTicks As Long = thisDate2.Ticks - centuryBegin.Ticks
         Dim elapsedSpan As New TimeSpan(elapsedTicks)
-        Dim TCP = New MTELTCP()
         Dim SWF = New FileSysM()
         ' Only the Minutes part (0-59) of the span is used. centuryBegin sits on a whole hour and
         ' no time zone conversion happens, so this is the current minute of the hour on the local
