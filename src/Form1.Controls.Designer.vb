@@ -56,7 +56,7 @@ Partial Class Form1
     Friend WithEvents GroupBox3 As GroupBox
     Friend WithEvents Label31 As Label
     Friend WithEvents txbNewGroupGUIDAlias As TextBox
-    Friend WithEvents btnGetAllGroup As Button
+    Friend WithEvents btnChangeRegionGroup As Button
     Friend WithEvents cmbNewGroup As ComboBox
     Friend WithEvents btnUpdateGroup As Button
     Friend WithEvents btnNewGroup As Button

@@ -124,7 +124,7 @@ Partial Class Form1
         Me.chkEnabledNewgroup = New System.Windows.Forms.CheckBox()
         Me.Label31 = New System.Windows.Forms.Label()
         Me.txbNewGroupGUIDAlias = New System.Windows.Forms.TextBox()
-        Me.btnGetAllGroup = New System.Windows.Forms.Button()
+        Me.btnChangeRegionGroup = New System.Windows.Forms.Button()
         Me.cmbNewGroup = New System.Windows.Forms.ComboBox()
         Me.btnUpdateGroup = New System.Windows.Forms.Button()
         Me.btnNewGroup = New System.Windows.Forms.Button()
@@ -1285,7 +1285,7 @@ Partial Class Form1
         Me.GroupBox3.Controls.Add(Me.chkEnabledNewgroup)
         Me.GroupBox3.Controls.Add(Me.Label31)
         Me.GroupBox3.Controls.Add(Me.txbNewGroupGUIDAlias)
-        Me.GroupBox3.Controls.Add(Me.btnGetAllGroup)
+        Me.GroupBox3.Controls.Add(Me.btnChangeRegionGroup)
         Me.GroupBox3.Controls.Add(Me.cmbNewGroup)
         Me.GroupBox3.Controls.Add(Me.btnUpdateGroup)
         Me.GroupBox3.Controls.Add(Me.btnNewGroup)
@@ -1448,15 +1448,15 @@ Partial Class Form1
         Me.txbNewGroupGUIDAlias.Size = New System.Drawing.Size(187, 32)
         Me.txbNewGroupGUIDAlias.TabIndex = 60
         '
-        'btnGetAllGroup
+        'btnChangeRegionGroup
         '
-        Me.btnGetAllGroup.Font = New System.Drawing.Font("Verdana", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btnGetAllGroup.Location = New System.Drawing.Point(264, 199)
-        Me.btnGetAllGroup.Name = "btnGetAllGroup"
-        Me.btnGetAllGroup.Size = New System.Drawing.Size(93, 33)
-        Me.btnGetAllGroup.TabIndex = 59
-        Me.btnGetAllGroup.Text = "Change"
-        Me.btnGetAllGroup.UseVisualStyleBackColor = True
+        Me.btnChangeRegionGroup.Font = New System.Drawing.Font("Verdana", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnChangeRegionGroup.Location = New System.Drawing.Point(264, 199)
+        Me.btnChangeRegionGroup.Name = "btnChangeRegionGroup"
+        Me.btnChangeRegionGroup.Size = New System.Drawing.Size(93, 33)
+        Me.btnChangeRegionGroup.TabIndex = 59
+        Me.btnChangeRegionGroup.Text = "Change"
+        Me.btnChangeRegionGroup.UseVisualStyleBackColor = True
         '
         'cmbNewGroup
         '

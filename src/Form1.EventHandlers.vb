@@ -269,7 +269,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub txbMemberDevice_TextChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txbMemberDevice.TextChanged
+    Private Sub txbMemberDevice_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txbMemberDevice.TextChanged
         PKF.ResetKeyActivity(txbMemberDevice.Text, 4)
     End Sub
 
@@ -330,11 +330,11 @@ Partial Public Class Form1
         AdoGroups2.LoadMaintenaceTabMemberDisplay(lbNewMemberDescript.SelectedIndex)
     End Sub
 
-    Private Sub btnNewUser_Click_1(ByVal sender As Object, ByVal e As EventArgs) Handles btnNewUser.Click
+    Private Sub btnNewUser_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnNewUser.Click
         PKF.AddNewUser()
     End Sub
 
-    Private Sub btnNewUserUpdate_Click_1(ByVal sender As Object, ByVal e As EventArgs) Handles btnNewUserUpdate.Click
+    Private Sub btnNewUserUpdate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnNewUserUpdate.Click
         PKF.DoUserUpdate()
     End Sub
 
@@ -348,7 +348,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub btnGetAllNetworks_Click_1(ByVal sender As Object, ByVal e As EventArgs) Handles btnChangeRegionUser.Click
+    Private Sub btnChangeRegionUser_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnChangeRegionUser.Click
         txbNewUserRegion.Text = cmbNewUserRegion.Text
         txbNewUserRegion.ForeColor = Color.Red
         ' The region text is set before CheckRegionTextMember runs, because the check reads it.
@@ -394,7 +394,7 @@ Partial Public Class Form1
         AdoGroups2.LoadMaintenaceTabGroupDisplay(lbSearchGroupName.SelectedIndex)
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGetAllGroup.Click
+    Private Sub btnChangeRegionGroup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnChangeRegionGroup.Click
         txbNewGroupRegion.Text = cmbNewGroup.Text
         ' The region is copied from the combo and highlighted before CheckRegionTextGroup reads
         ' it.
@@ -432,7 +432,7 @@ Partial Public Class Form1
         txbNewgroupName.ForeColor = Color.Red
     End Sub
 
-    Private Sub btnClearGroup_Click_1(ByVal sender As Object, ByVal e As EventArgs) Handles btnClearGroup.Click
+    Private Sub btnClearGroup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClearGroup.Click
         AdoGroups2.ClearGroupDisplay(False)
     End Sub
 
@@ -552,7 +552,7 @@ Partial Public Class Form1
 
 
 
-    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrConnection.Tick
+    Private Sub tmrConnection_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrConnection.Tick
         Dim thisDate2 As DateTime = DateTime.Now     ' Create a new instance and assign it the current system date and time
         Dim elapsedTicks As Long = thisDate2.Ticks - centuryBegin.Ticks
         Dim elapsedSpan As New TimeSpan(elapsedTicks)

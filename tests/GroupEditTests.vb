@@ -8,7 +8,7 @@ Public Class GroupEditTests
     ''' <summary>Picks both from their combos and copies them with their Change buttons.</summary>
     Private Shared Sub ChooseRegionAndType(region As String, type As String)
         Form.cmbNewGroup.Text = region
-        Press(Form.btnGetAllGroup)
+        Press(Form.btnChangeRegionGroup)
         Form.cmbGroupType.Text = type
         Press(Form.btnChangeType)
     End Sub
