@@ -45,14 +45,14 @@ Public Class ADOGroups
     Private ReadOnly Mainform As Form
 
     Public AL As Logging
-    Public TCPMTEL4 As MTELTCP
+    Public TCPMTEL As MTELTCP
     Public SWF As FileSysM
 
 
     Sub New()
 
         AL = New Logging
-        TCPMTEL4 = New MTELTCP
+        TCPMTEL = New MTELTCP
         SWF = New FileSysM
 
     End Sub
@@ -320,11 +320,11 @@ Public Class ADOGroups
 
                 Try
 
-                    Dim r0Data As ADODB.Recordset = New ADODB.Recordset
+                    Dim RSAdata As ADODB.Recordset = New ADODB.Recordset
 
                     RS_QUERY = "SELECT * FROM dbo.CYVATRAAccounts WHERE (AccountName LIKE '%" & CheckTextDelimiterSQL(inputstg) & "%')"
-                    r0Data.Open(RS_QUERY, MasterCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
-                    GetUserAccount = r0Data
+                    RSAdata.Open(RS_QUERY, MasterCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                    GetUserAccount = RSAdata
 
                 Catch ex As Exception
                     MsgBox("GetSortedGroup: there was a problem printing the dataset" & vbCrLf & vbCrLf & ex.Message)
@@ -986,17 +986,17 @@ Public Class ADOGroups
                     rSDevicers.Open(RS_QUERY, MasterCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
 
                     While rSDevicers.EOF = False
-                        Dim NameLAr As String
+                        Dim MemberName As String
 
                         If IsDBNull(rSDevicers.Fields("Description").Value) Then
-                            NameLAr = "Unknown"
+                            MemberName = "Unknown"
                         Else
-                            NameLAr = rSDevicers.Fields("Description").Value
+                            MemberName = rSDevicers.Fields("Description").Value
                         End If
 
                         If rSDevicers.RecordCount = 1 Then
                             .btnChange.Visible = True
-                            .txbMaintName.Text = NameLAr
+                            .txbMaintName.Text = MemberName
                             .txbOldNumber.Text = rSDevicers.Fields("PagerID").Value
                             GetGroupfromDeviceMaint(.txbOldNumber.Text)
                         Else
@@ -1304,33 +1304,33 @@ Public Class ADOGroups
 
             If MasterCon.State = 1 Then
 
-                Dim rS2Devicers As ADODB.Recordset
+                Dim rSDevicers As ADODB.Recordset
                 Dim RS_QUERY As String = "Query not set"
                 Form1.lbGroups.Items.Clear()
 
                 Try
 
-                    rS2Devicers = New ADODB.Recordset
+                    rSDevicers = New ADODB.Recordset
 
                     RS_QUERY = "SELECT * FROM dbo.CYVATRAGroup WHERE (GPUID = '" & CheckTextDelimiterSQL(inputstg) & "')"
-                    rS2Devicers.Open(RS_QUERY, MasterCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                    rSDevicers.Open(RS_QUERY, MasterCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
                     Form1.lbGroups.Items.Clear()
 
-                    If rS2Devicers.EOF = False Then
+                    If rSDevicers.EOF = False Then
 
-                        While rS2Devicers.EOF = False
+                        While rSDevicers.EOF = False
 
-                            Form1.lbGroups.Items.Add(rS2Devicers.Fields("GroupName").Value)
+                            Form1.lbGroups.Items.Add(rSDevicers.Fields("GroupName").Value)
 
-                            If rS2Devicers.RecordCount = 1 Then
-                                DoGroupMembershipDisplay(rS2Devicers)
+                            If rSDevicers.RecordCount = 1 Then
+                                DoGroupMembershipDisplay(rSDevicers)
                                 GetGroupMembersGPSQLID(GPSQLID, True)
                                 SetSearchUser(True)
                             Else
                                 ClearGroupMembership()
                             End If
 
-                            rS2Devicers.MoveNext()
+                            rSDevicers.MoveNext()
 
                         End While
 
@@ -1338,7 +1338,7 @@ Public Class ADOGroups
                         MsgBox("There are no records in dataset for GPUID -> [" & inputstg & "]")
                     End If
 
-                    rS2Devicers.Close()
+                    rSDevicers.Close()
 
                 Catch ex As Exception
                     MsgBox("there was a problem printing the dataset" & vbCrLf & vbCrLf & ex.Message)
@@ -1355,7 +1355,7 @@ Public Class ADOGroups
 
         With Form1
 
-            Dim rS2Devicers As ADODB.Recordset
+            Dim rSDevicers As ADODB.Recordset
             Dim RS_QUERY As String
 
             If MasterCon.State = 0 Then ConnectDB()
@@ -1369,47 +1369,47 @@ Public Class ADOGroups
 
                 Try
 
-                    rS2Devicers = New ADODB.Recordset
+                    rSDevicers = New ADODB.Recordset
 
                     RS_QUERY = "SELECT * FROM dbo.CYVATRAGroup WHERE (GPUID LIKE '%" & CheckTextDelimiterSQL(inputstg) & "%')"
-                    rS2Devicers.Open(RS_QUERY, MasterCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                    rSDevicers.Open(RS_QUERY, MasterCon, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
                     Form1.lbGroups.Items.Clear()
 
-                    If rS2Devicers.EOF = False Then
+                    If rSDevicers.EOF = False Then
 
-                        While Not rS2Devicers.EOF
+                        While Not rSDevicers.EOF
 
-                            Form1.lbGroups.Items.Add(rS2Devicers.Fields("GroupName").Value)
+                            Form1.lbGroups.Items.Add(rSDevicers.Fields("GroupName").Value)
 
-                            If rS2Devicers.RecordCount = 1 Then
+                            If rSDevicers.RecordCount = 1 Then
 
-                                If IsDBNull(rS2Devicers.Fields("LockedBy").Value) Then
+                                If IsDBNull(rSDevicers.Fields("LockedBy").Value) Then
                                     MyData = True
                                     .lbLOCK.Visible = True
-                                    LOCKGROUP(rS2Devicers.Fields("GPSQLID").Value)
+                                    LOCKGROUP(rSDevicers.Fields("GPSQLID").Value)
                                 Else
 
-                                    If rS2Devicers.Fields("LockedBy").Value = PWD.GetUserName Then
+                                    If rSDevicers.Fields("LockedBy").Value = PWD.GetUserName Then
                                         MyData = True
                                     End If
 
                                 End If
 
                                 If MyData Then
-                                    LOCKGROUP(rS2Devicers.Fields("GPSQLID").Value)
-                                    DoGroupMembershipDisplay(rS2Devicers)
+                                    LOCKGROUP(rSDevicers.Fields("GPSQLID").Value)
+                                    DoGroupMembershipDisplay(rSDevicers)
                                     SetSearchUser(True)
                                     GetGroupMembersGPSQLID(GPSQLID, True)
                                 Else
                                     ClearGroupMembership()
-                                    MsgBox("This record was locked by user " & rS2Devicers.Fields("LockedBy").Value & " at " & rS2Devicers.Fields("DT_LockedTime").Value)
+                                    MsgBox("This record was locked by user " & rSDevicers.Fields("LockedBy").Value & " at " & rSDevicers.Fields("DT_LockedTime").Value)
                                 End If
 
                             Else
                                 ClearGroupMembership()
                             End If
 
-                            rS2Devicers.MoveNext()
+                            rSDevicers.MoveNext()
 
                         End While
 
@@ -1417,7 +1417,7 @@ Public Class ADOGroups
                         .txbGUID.Text = ""
                     End If
 
-                    rS2Devicers.Close()
+                    rSDevicers.Close()
 
                 Catch ex As Exception
 
@@ -1848,29 +1848,29 @@ Public Class ADOGroups
 
             While rdata.EOF = False
 
-                Dim DeviceDescript As String
-                Dim DeviceLAr As String
-                Dim DeviceInfo As String
+                Dim MemberLine As String
+                Dim MemberName As String
+                Dim MemberDevice As String
 
                 If IsDBNull(rdata.Fields("Description").Value) Then
-                    DeviceLAr = "Unknown"
+                    MemberName = "Unknown"
                 Else
-                    DeviceLAr = rdata.Fields("Description").Value
+                    MemberName = rdata.Fields("Description").Value
                 End If
 
-                DeviceInfo = rdata.Fields("PagerID").Value
+                MemberDevice = rdata.Fields("PagerID").Value
 
-                DeviceDescript = Strings.Left(DeviceInfo & "       ", 12) & DeviceLAr
-                .lbNewMemberDescript.Items.Add(DeviceDescript)
+                MemberLine = Strings.Left(MemberDevice & "       ", 12) & MemberName
+                .lbNewMemberDescript.Items.Add(MemberLine)
 
-                MNSM.Add(DeviceLAr)
-                MNSD.Add(DeviceInfo)
+                MNSM.Add(MemberName)
+                MNSD.Add(MemberDevice)
 
                 If rdata.RecordCount = 1 Then
 
-                    AL.AddNewUpdateLog("Found user in CYVATRAUser table [" & DeviceLAr & "]")
-                    .txbNewUserDevice.Text = DeviceInfo
-                    .txbNewUserName.Text = DeviceLAr
+                    AL.AddNewUpdateLog("Found user in CYVATRAUser table [" & MemberName & "]")
+                    .txbNewUserDevice.Text = MemberDevice
+                    .txbNewUserName.Text = MemberName
                     .txbNewUserNetwork.Text = rdata.Fields("Network").Value
                     .txbNewUserRegion.Text = rdata.Fields("Region").Value
 
@@ -1882,8 +1882,8 @@ Public Class ADOGroups
                     .cmbNewUserRegion.Enabled = True
 
                     MemberList.Clear()
-                    MemberList.Add(DeviceInfo)
-                    MemberList.Add(DeviceLAr)
+                    MemberList.Add(MemberDevice)
+                    MemberList.Add(MemberName)
                     MemberList.Add(rdata.Fields("Network").Value)
                     MemberList.Add(rdata.Fields("Region").Value)
 
@@ -2411,13 +2411,13 @@ Public Class ADOGroups
         Dim gpsqlid As Long
 
         gpsqlid = GetGPSQLIDfromGPUID(id)
-        TCPMTEL4.SendPacket("MDSE|UPDATE|GROUP|" & gpsqlid)
+        TCPMTEL.SendPacket("MDSE|UPDATE|GROUP|" & gpsqlid)
 
     End Sub
 
     Public Sub SendUpdateMembership(ByVal id As Long)
 
-        TCPMTEL4.SendPacket("MDSE|UPDATE|MEMBERSHIP|" & id)
+        TCPMTEL.SendPacket("MDSE|UPDATE|MEMBERSHIP|" & id)
 
     End Sub
 
@@ -2457,7 +2457,7 @@ Public Class ADOGroups
 
     End Function
 
-    Public Function InsertRecordGroupMember(ByVal devicestg As String, ByVal gsstsg As Integer) As Boolean
+    Public Function InsertRecordGroupMember(ByVal devicestg As String, ByVal gpindex As Integer) As Boolean
 
         With Form1
 
@@ -2472,11 +2472,11 @@ Public Class ADOGroups
 
                     RS_QUERY = "Query Not Set"
                     RS_QUERY = "INSERT INTO dbo.CYVATRAGroupMembers (PagerID,GPSQLID) " &
-                            "VALUES('" & CheckTextDelimiterSQL(devicestg) & "'," & gsstsg & ")"
+                            "VALUES('" & CheckTextDelimiterSQL(devicestg) & "'," & gpindex & ")"
                     MasterCon.Execute(RS_QUERY, RecordsAffected)
 
                     If RecordsAffected > 0 Then
-                        AL.AddAuditLog("Inserted into User [" & devicestg & "] [" & gsstsg & "]")
+                        AL.AddAuditLog("Inserted into User [" & devicestg & "] [" & gpindex & "]")
                         InsertRecordGroupMember = True
                     End If
 

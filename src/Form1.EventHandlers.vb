@@ -10,7 +10,7 @@ Partial Public Class Form1
     Public PKF As New Processkey
     Public GV As New ValidationLogic
     Public PasswrdCheck As New Psswrd
-    Public TCPMTEL3 As New MTELTCP
+    Public TCPMTEL As New MTELTCP
     Public SWF As New FileSysM
     Public TT As New ToolTip
     ''' <summary>
@@ -31,8 +31,8 @@ Partial Public Class Form1
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
-        Dim thisDate2 As DateTime = DateTime.Now     ' Create a new instance and assign it the current system date and time
-        Dim elapsedTicks As Long = thisDate2.Ticks - centuryBegin.Ticks
+        Dim thisDate As DateTime = DateTime.Now     ' Create a new instance and assign it the current system date and time
+        Dim elapsedTicks As Long = thisDate.Ticks - centuryBegin.Ticks
         Dim elapsedSpan As New TimeSpan(elapsedTicks)
         Dim SWF = New FileSysM()
         ' Only the Minutes part (0-59) of the span is used. centuryBegin sits on a whole hour and
@@ -53,13 +53,12 @@ Partial Public Class Form1
         If ADOGroups.Debug = Nothing Then
             PasswrdCheck.LockEditor()
             clrW02.Visible = False
-            ' This connects through TCPMTEL3, the link that the status and the timer ticks use.
-            TCPMTEL3.StartConnection()
+            TCPMTEL.StartConnection()
         Else
             If ADOGroups.Debug = "False" Then
                 PasswrdCheck.LockEditor()
                 clrW02.Visible = False
-                TCPMTEL3.StartConnection()
+                TCPMTEL.StartConnection()
             Else
                 ' Any other Debug value skips the lock and the TCP start and shows the reset
                 ' button.
@@ -507,8 +506,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TabControl1.SelectedIndexChanged
-        Dim thisDate2 As DateTime = DateTime.Now     ' Create a new instance and assign it the current system date and time
-        Dim elapsedTicks As Long = thisDate2.Ticks - centuryBegin.Ticks
+        Dim thisDate As DateTime = DateTime.Now     ' Create a new instance and assign it the current system date and time
+        Dim elapsedTicks As Long = thisDate.Ticks - centuryBegin.Ticks
         Dim elapsedSpan As New TimeSpan(elapsedTicks)
 
         ' Entering a tab re-runs the search for whatever is left in that tab's boxes. Tabs 3-5
@@ -553,12 +552,12 @@ Partial Public Class Form1
 
 
     Private Sub tmrConnection_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrConnection.Tick
-        Dim thisDate2 As DateTime = DateTime.Now     ' Create a new instance and assign it the current system date and time
-        Dim elapsedTicks As Long = thisDate2.Ticks - centuryBegin.Ticks
+        Dim thisDate As DateTime = DateTime.Now     ' Create a new instance and assign it the current system date and time
+        Dim elapsedTicks As Long = thisDate.Ticks - centuryBegin.Ticks
         Dim elapsedSpan As New TimeSpan(elapsedTicks)
 
         Dim strTCPconection As String
-        If TCPMTEL3.IsConnection = True Then
+        If TCPMTEL.IsConnection = True Then
             strTCPconection = "Connected to PageDirect"
         Else
             strTCPconection = "Not connected to PageDirect"
@@ -584,7 +583,7 @@ Partial Public Class Form1
         ' link is closed last.
         AdoGroups2.ClearLocks()
         AdoGroups2.CloseDatabase()
-        TCPMTEL3.CloseConnection()
+        TCPMTEL.CloseConnection()
     End Sub
 
 
@@ -600,13 +599,13 @@ Partial Public Class Form1
     Private Sub tmrTCP_Tick(sender As Object, e As EventArgs) Handles tmrTCP.Tick
         ' The link is advanced only from this timer. IsConnection is read each tmrConnection tick
         ' for the title.
-        TCPMTEL3.RunConnection()
+        TCPMTEL.RunConnection()
 
     End Sub
 
     Private Sub tmrWDOG_Tick(sender As Object, e As EventArgs) Handles tmrWDOG.Tick
         ' Sent on every tmrWDOG tick, independent of tmrTCP driving RunConnection.
-        TCPMTEL3.SendPacket("WDOG")
+        TCPMTEL.SendPacket("WDOG")
     End Sub
 
     Private Sub btnGetAllGroups_Click(sender As Object, e As EventArgs) Handles btnGetAllGroups.Click

@@ -19,7 +19,7 @@ Public Class Processkey
     Dim keytimer(15) As Integer
     Dim keytimerstate(15) As Integer
     Public PPW As New Psswrd
-    Public TCPMTEL2 As New MTELTCP
+    Public TCPMTEL As New MTELTCP
 
     ''' <summary>
     ''' These are Shared, so a value set through SetFoundUser is seen by every Processkey instance.
@@ -57,7 +57,7 @@ Public Class Processkey
                         ' The service is told only after the database change has succeeded. The
                         ' message is pipe-delimited, e.g. old 1234 and new 5678 give
                         ' "MDSE|CHANGE|DEVICE|1234|5678".
-                        TCPMTEL2.SendPacket("MDSE|CHANGE|DEVICE|" & .txbOldNumber.Text & "|" & .txbNewNumber.Text)
+                        TCPMTEL.SendPacket("MDSE|CHANGE|DEVICE|" & .txbOldNumber.Text & "|" & .txbNewNumber.Text)
                     Else
                         MsgBox("Failed to UPDATE old number to new")
                     End If
@@ -92,7 +92,7 @@ Public Class Processkey
 
         With Form1
 
-            Dim WHSTG2 As String
+            Dim RS_UPDATE As String
 
             Dim changergrp As Boolean
 
@@ -104,9 +104,9 @@ Public Class Processkey
                     ' here does not break the later updates. txbGPSQLID must hold an integer, or
                     ' CInt raises an exception. Single quotes in the value are doubled before it
                     ' is quoted.
-                    WHSTG2 = "UPDATE dbo.CYVATRAGroup SET GPUID = '" & .txbNewGroupGUID.Text.Replace("'", "''") & "' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
+                    RS_UPDATE = "UPDATE dbo.CYVATRAGroup SET GPUID = '" & .txbNewGroupGUID.Text.Replace("'", "''") & "' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
 
-                    If AdoGroups2.ChangeGroup(WHSTG2) Then
+                    If AdoGroups2.ChangeGroup(RS_UPDATE) Then
                         AL.AddAuditLog("Update Group [GUID] was [" & AdoGroups2.GetGroupListItem(0) & "] now set to [" & .txbNewGroupGUID.Text & "]")
                         AL.AddNewGroupUpdateLog("Update Group [GUID] was successful for GPSQLID " & .txbGPSQLID.Text)
                     Else
@@ -125,9 +125,9 @@ Public Class Processkey
 
                 If AdoGroups2.GetGroupListItem(1) <> .txbNewgroupName.Text Then
 
-                    WHSTG2 = "UPDATE dbo.CYVATRAGroup SET GroupName = '" & .txbNewgroupName.Text.Replace("'", "''") & "' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
+                    RS_UPDATE = "UPDATE dbo.CYVATRAGroup SET GroupName = '" & .txbNewgroupName.Text.Replace("'", "''") & "' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
 
-                    If AdoGroups2.ChangeGroup(WHSTG2) Then
+                    If AdoGroups2.ChangeGroup(RS_UPDATE) Then
                         AL.AddAuditLog("Update Group [GroupName] was [" & AdoGroups2.GetGroupListItem(1) & "] now set to [" & .txbNewgroupName.Text & "]")
                         AL.AddNewGroupUpdateLog("Update Group [GroupName] was successful")
                     Else
@@ -143,9 +143,9 @@ Public Class Processkey
 
                 If AdoGroups2.GetGroupListItem(2) <> .txbNewGroupRegion.Text Then
 
-                    WHSTG2 = "UPDATE dbo.CYVATRAGroup SET Region = '" & .txbNewGroupRegion.Text.Replace("'", "''") & "' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
+                    RS_UPDATE = "UPDATE dbo.CYVATRAGroup SET Region = '" & .txbNewGroupRegion.Text.Replace("'", "''") & "' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
 
-                    If AdoGroups2.ChangeGroup(WHSTG2) Then
+                    If AdoGroups2.ChangeGroup(RS_UPDATE) Then
                         AL.AddAuditLog("Update Group [Region] was [" & AdoGroups2.GetGroupListItem(2) & "] now set to [" & .txbNewGroupRegion.Text & "]")
                         AL.AddNewGroupUpdateLog("Update Group [Region] was successful")
                     Else
@@ -161,9 +161,9 @@ Public Class Processkey
 
                 If AdoGroups2.GetGroupListItem(8) <> .txbGroupType.Text Then
 
-                    WHSTG2 = "UPDATE dbo.CYVATRAGroup SET GroupType = '" & .txbGroupType.Text.Replace("'", "''") & "' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
+                    RS_UPDATE = "UPDATE dbo.CYVATRAGroup SET GroupType = '" & .txbGroupType.Text.Replace("'", "''") & "' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
 
-                    If AdoGroups2.ChangeGroup(WHSTG2) Then
+                    If AdoGroups2.ChangeGroup(RS_UPDATE) Then
                         AL.AddAuditLog("Update Group [GroupType] was [" & AdoGroups2.GetGroupListItem(8) & "] now set to [" & .txbGroupType.Text & "]")
                         AL.AddNewGroupUpdateLog("Update Group [GroupType] was successful")
                     Else
@@ -178,22 +178,22 @@ Public Class Processkey
             If .txbNewGroupGUID.Text <> "" Then
 
                 ' Cleared so that an empty string means this flag needs no write.
-                WHSTG2 = ""
+                RS_UPDATE = ""
 
                 ' The flag is kept as the text "True" or "False". Any cached value other than
                 ' "True" counts as off, and a statement is built only when the checkbox disagrees.
                 If AdoGroups2.GetGroupListItem(4) <> "True" Then
                     If .chkEnabledNewgroup.Checked Then
-                        WHSTG2 = "UPDATE dbo.CYVATRAGroup SET IsEnabled = 'True' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
+                        RS_UPDATE = "UPDATE dbo.CYVATRAGroup SET IsEnabled = 'True' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
                     End If
                 Else
                     If Not .chkEnabledNewgroup.Checked Then
-                        WHSTG2 = "UPDATE dbo.CYVATRAGroup SET IsEnabled = 'False' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
+                        RS_UPDATE = "UPDATE dbo.CYVATRAGroup SET IsEnabled = 'False' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
                     End If
                 End If
 
-                If WHSTG2 <> "" Then
-                    If AdoGroups2.ChangeGroup(WHSTG2) Then
+                If RS_UPDATE <> "" Then
+                    If AdoGroups2.ChangeGroup(RS_UPDATE) Then
                         AL.AddAuditLog("Update Group [IsEnabled] was [" & AdoGroups2.GetGroupListItem(4) & "] now set to [" & .chkEnabledNewgroup.Checked & "]")
                         AL.AddNewGroupUpdateLog("Update Group [Enabled] was successful")
                     Else
@@ -206,20 +206,20 @@ Public Class Processkey
 
             If .txbNewGroupGUID.Text <> "" Then
 
-                WHSTG2 = ""
+                RS_UPDATE = ""
 
                 If AdoGroups2.GetGroupListItem(5) <> "True" Then
                     If .chkCADNewGroup.Checked Then
-                        WHSTG2 = "UPDATE dbo.CYVATRAGroup SET CAD_Verified = 'True' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
+                        RS_UPDATE = "UPDATE dbo.CYVATRAGroup SET CAD_Verified = 'True' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
                     End If
                 Else
                     If Not .chkCADNewGroup.Checked Then
-                        WHSTG2 = "UPDATE dbo.CYVATRAGroup SET CAD_Verified = 'False' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
+                        RS_UPDATE = "UPDATE dbo.CYVATRAGroup SET CAD_Verified = 'False' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
                     End If
                 End If
 
-                If WHSTG2 <> "" Then
-                    If AdoGroups2.ChangeGroup(WHSTG2) Then
+                If RS_UPDATE <> "" Then
+                    If AdoGroups2.ChangeGroup(RS_UPDATE) Then
                         AL.AddAuditLog("Update Group [CAD_Verified] was [" & AdoGroups2.GetGroupListItem(5) & "] now set to [" & .chkCADNewGroup.Checked & "]")
                         AL.AddNewGroupUpdateLog("Update Group [CAD_Verified] was successful")
                     Else
@@ -232,21 +232,21 @@ Public Class Processkey
 
             If .txbNewGroupGUID.Text <> "" Then
 
-                WHSTG2 = ""
+                RS_UPDATE = ""
 
                 If AdoGroups2.GetGroupListItem(6) <> "True" Then
                     If .chkActivation.Checked Then
-                        WHSTG2 = "UPDATE dbo.CYVATRAGroup SET Activation = 'True' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
+                        RS_UPDATE = "UPDATE dbo.CYVATRAGroup SET Activation = 'True' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
                     End If
 
                 Else
                     If Not .chkActivation.Checked Then
-                        WHSTG2 = "UPDATE dbo.CYVATRAGroup SET Activation = 'False' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
+                        RS_UPDATE = "UPDATE dbo.CYVATRAGroup SET Activation = 'False' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
                     End If
                 End If
 
-                If WHSTG2 <> "" Then
-                    If AdoGroups2.ChangeGroup(WHSTG2) Then
+                If RS_UPDATE <> "" Then
+                    If AdoGroups2.ChangeGroup(RS_UPDATE) Then
                         AL.AddAuditLog("Update Group [Activation] was [" & AdoGroups2.GetGroupListItem(6) & "] now set to [" & .chkActivation.Checked & "]")
                         AL.AddNewGroupUpdateLog("Update Group [Activation] was successful")
                     Else
@@ -266,9 +266,9 @@ Public Class Processkey
                     ' audit line still records the text as typed.
                     Dim cleanedstring As String = AdoGroups2.CheckTextDelimiterSQL(.txbInfo.Text)
 
-                    WHSTG2 = "UPDATE dbo.CYVATRAGroup SET Special_Information = '" & cleanedstring & "' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
+                    RS_UPDATE = "UPDATE dbo.CYVATRAGroup SET Special_Information = '" & cleanedstring & "' WHERE(GPSQLID = " & CInt(.txbGPSQLID.Text) & ")"
 
-                    If AdoGroups2.ChangeGroup(WHSTG2) Then
+                    If AdoGroups2.ChangeGroup(RS_UPDATE) Then
                         AL.AddAuditLog("Update Group [Special Info] was [" & AdoGroups2.GetGroupListItem(7) & "] now set to [" & .txbInfo.Text & "]")
                         AL.AddNewGroupUpdateLog("Update Group [Special Info] was successful")
                     Else

@@ -17,7 +17,7 @@ Public Class ValidationLogic
     'Open connection to SQL database and populate name and description fields
     Public Sub UpdateUser()
         Dim TM As Form1 = Form1
-        Dim rsdataGroup, rsdata2 As New ADODB.Recordset
+        Dim rsdataGroup, rsdataUser As New ADODB.Recordset
         'CHECK IF SQL CONNECTION IS OPEN
         ReadAllSettings()
         ' ADO state 0 is closed; an already open connection is reused rather than reopened.
@@ -33,42 +33,42 @@ Public Class ValidationLogic
             Dim SqlQuery As String = "Query Not Set"
             'loading the recordset
             Try
-                rsdata2 = New ADODB.Recordset
+                rsdataUser = New ADODB.Recordset
                 SqlQuery = "Select * FROM dbo.CYVATRAUserMTEL ORDER BY CNumber ASC"
-                rsdata2.Open(SqlQuery, MasterCon, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
+                rsdataUser.Open(SqlQuery, MasterCon, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
 
             Catch ex As Exception
                 MsgBox("there was a problem printing the dataset" & vbCrLf & vbCrLf & ex.Message)
                 Exit Sub
             End Try
-            While rsdata2.EOF = False
-                If rsdata2.Fields("CNumber").Value <> "" Then
+            While rsdataUser.EOF = False
+                If rsdataUser.Fields("CNumber").Value <> "" Then
                     ' A failure on one row is written to the log file and the loop goes on to the next row.
                     Try
                         Dim Temp As String
-                        Temp = "F" & Right(rsdata2.Fields("Region").Value & "", 1)
+                        Temp = "F" & Right(rsdataUser.Fields("Region").Value & "", 1)
                         SqlQuery = "UPDATE dbo.CYVATRAUser SET Description = ? WHERE (PagerID = ?)"
                         Dim UpdateCmd As New ADODB.Command
                         UpdateCmd.ActiveConnection = MasterCon
                         UpdateCmd.CommandText = SqlQuery
                         ' Appending "" turns a Null field into an empty string, and the +1 keeps
                         ' the parameter size at least 1, so an empty Owner gives size 1.
-                        UpdateCmd.Parameters.Append(UpdateCmd.CreateParameter("Description", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Len(rsdata2.Fields("Owner").Value & "") + 1, rsdata2.Fields("Owner").Value & ""))
-                        UpdateCmd.Parameters.Append(UpdateCmd.CreateParameter("PagerID", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Len(rsdata2.Fields("CNumber").Value & "") + 1, rsdata2.Fields("CNumber").Value & ""))
+                        UpdateCmd.Parameters.Append(UpdateCmd.CreateParameter("Description", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Len(rsdataUser.Fields("Owner").Value & "") + 1, rsdataUser.Fields("Owner").Value & ""))
+                        UpdateCmd.Parameters.Append(UpdateCmd.CreateParameter("PagerID", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Len(rsdataUser.Fields("CNumber").Value & "") + 1, rsdataUser.Fields("CNumber").Value & ""))
                         ' Execute fills RecordsAffected, so only rows whose PagerID matched a user
                         ' are logged.
                         UpdateCmd.Execute(RecordsAffected)
                         If RecordsAffected > 0 Then
-                            SWP.WriteToFile("Updated name to " & rsdata2.Fields("Owner").Value)
+                            SWP.WriteToFile("Updated name to " & rsdataUser.Fields("Owner").Value)
                         End If
                     Catch ex As Exception
-                        SWP.WriteToFile("FAILED to update name to " & rsdata2.Fields("Owner").Value & " " & ex.Message)
+                        SWP.WriteToFile("FAILED to update name to " & rsdataUser.Fields("Owner").Value & " " & ex.Message)
                     End Try
 
                 End If
-                rsdata2.MoveNext()
+                rsdataUser.MoveNext()
             End While
-            rsdata2.Close()
+            rsdataUser.Close()
         Else
 
         End If

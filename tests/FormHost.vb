@@ -89,7 +89,7 @@ Public Module FormHost
     Public Function LogInConnected() As PageDirectServer
         Dim server As New PageDirectServer(ConfigurationManager.AppSettings("PageDirectPort_1"))
         LoginTests.LogIn()
-        WaitFor(Function() Form.TCPMTEL3.IsConnection())
+        WaitFor(Function() Form.TCPMTEL.IsConnection())
         Return server
     End Function
 

@@ -7,7 +7,7 @@ Public Class PageDirectTests
         Run(Sub()
                 ' Only server 2 listens, so the program has to move on from the others.
                 Using server As New PageDirectServer(ConfigurationManager.AppSettings("PageDirectPort_2"))
-                    Dim link = Form.TCPMTEL3
+                    Dim link = Form.TCPMTEL
                     Assert.False(link.SendPacket("MDSE|UPDATE|GROUP|7"))
                     Form.tmrConnection.Interval = 100
                     LoginTests.LogIn()
@@ -25,7 +25,7 @@ Public Class PageDirectTests
     Public Sub Link_AfterTheServerDropsQueuesThePacketAndSendsItOnceBackUp()
         Run(Sub()
                 Dim port = ConfigurationManager.AppSettings("PageDirectPort_2")
-                Dim link = Form.TCPMTEL3
+                Dim link = Form.TCPMTEL
                 Using server As New PageDirectServer(port)
                     LoginTests.LogIn()
                     WaitFor(Function() server.Packets.Contains("WDOG"))
@@ -45,7 +45,7 @@ Public Class PageDirectTests
                 listener.Start()
                 Try
                     LoginTests.LogIn()
-                    WaitFor(Function() Form.TCPMTEL3.IsConnection())
+                    WaitFor(Function() Form.TCPMTEL.IsConnection())
                     Using peer = listener.AcceptTcpClient()
                         Dim send = Sub(packet As String) peer.GetStream().Write(Text.Encoding.ASCII.GetBytes(packet), 0, packet.Length)
                         send(ChrW(2) & "ACK" & ChrW(3) & ChrW(2) & "WD")
