@@ -1033,13 +1033,13 @@ Public Class ADOGroups
             While Not rs2Data.EOF
 
                 If IsDBNull(rs2Data.Fields("PagerID").Value) Then
-                    DTemp = "Unknown" & CStr(Counter)
+                    DTemp = "Unknown" & Counter
                 Else
                     DTemp = rs2Data.Fields("PagerID").Value
                 End If
 
                 If IsDBNull(rs2Data.Fields("Description").Value) Then
-                    MTemp = "Unknown" & CStr(Counter)
+                    MTemp = "Unknown" & Counter
                 Else
                     MTemp = rs2Data.Fields("Description").Value
                 End If
@@ -2509,7 +2509,7 @@ Public Class ADOGroups
                         usernamestg = GetUserfromDevice(devicestg)
 
                         If devicestg = "" Then
-                            MsgBox("There is no device for user -> [" & usernamestg.ToString & "]")
+                            MsgBox("There is no device for user -> [" & usernamestg & "]")
                             Exit Sub
                         End If
 
@@ -2529,10 +2529,9 @@ Public Class ADOGroups
                         If RecordsAffected > 0 Then
 
                             groupnamestg = GetGroupNamefromGPSQLID(GPSQLID)
-                            AL.AddAuditLog("Inserted into GroupMembers [" & GetGroupNamefromGPSQLID(GPSQLID) & "] [" & usernamestg & "]   [" & devicestg & "]")
+                            AL.AddAuditLog("Inserted into GroupMembers [" & groupnamestg & "] [" & usernamestg & "]   [" & devicestg & "]")
                             SendUpdateMembership(GPSQLID)
-                            groupnamestg = GetGPUIDfromGPSQLID(GPSQLID)
-                            SendUpdateGroupGPUID(groupnamestg)
+                            SendUpdateGroupGPUID(GetGPUIDfromGPSQLID(GPSQLID))
 
                         End If
 

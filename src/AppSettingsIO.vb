@@ -19,16 +19,11 @@ Public Class AppSettingsIO
 
 
     Sub ReadAllSettings()
-        Dim mainForm As Form = Form1
         ' Get the AppSettings section.
         Dim configSettings As System.Collections.Specialized.NameValueCollection
 
         Try
             configSettings = System.Configuration.ConfigurationManager.AppSettings
-
-            Dim appSettingsSection As Object = System.Configuration.ConfigurationManager.GetSection("Configuration")
-
-            Dim RegionTypeStg As String = ""
 
             ' Get the AppSettings section elements.
             If configSettings.Count = 0 Then
@@ -47,7 +42,7 @@ Public Class AppSettingsIO
                     Case "Initial Catalog" : ADOGroups.InitialCatalogStg = configSettings(key)
                     Case "Integrated Security" : ADOGroups.SecurityStg = configSettings(key)
 
-                    Case "RegionType" : RegionTypeStg = configSettings(key) : GetRegionType(RegionTypeStg)
+                    Case "RegionType" : GetRegionType(configSettings(key))
                     Case "PageDirectIP_1" : MTELTCP.IPStg1 = configSettings(key)
                     Case "PageDirectPort_1" : MTELTCP.PortStg1 = configSettings(key)
                     Case "PageDirectIP_2" : MTELTCP.IPStg2 = configSettings(key)
@@ -55,7 +50,7 @@ Public Class AppSettingsIO
                     Case "PageDirectIP_3" : MTELTCP.IPStg3 = configSettings(key)
                     Case "PageDirectPort_3" : MTELTCP.PortStg3 = configSettings(key)
                     Case "DebugGTEJKUFHOPODSW" : ADOGroups.Debug = configSettings(key)
-                    Case "GroupType" : Dim GroupTypeStg As String = configSettings(key) : GetGroupType(GroupTypeStg)
+                    Case "GroupType" : GetGroupType(configSettings(key))
 
                 End Select
 

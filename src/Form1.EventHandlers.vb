@@ -34,7 +34,6 @@ Partial Public Class Form1
         Dim thisDate As DateTime = DateTime.Now     ' Create a new instance and assign it the current system date and time
         Dim elapsedTicks As Long = thisDate.Ticks - centuryBegin.Ticks
         Dim elapsedSpan As New TimeSpan(elapsedTicks)
-        Dim SWF = New FileSysM()
         ' Only the Minutes part (0-59) of the span is used. centuryBegin sits on a whole hour and
         ' no time zone conversion happens, so this is the current minute of the hour on the local
         ' clock.
@@ -67,7 +66,7 @@ Partial Public Class Form1
             End If
         End If
 
-        Me.Text = "CYVATRA Editor BETA V1.81          BELTEREL Communications 2023"
+        Me.Text = "CYVATRA Editor BETA " & VersionRelease & "          BELTEREL Communications 2023"
         LastSearch = True
         tmrProcess.Enabled = True
         tmrConnection.Enabled = True
@@ -125,9 +124,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub txbGroupName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txbGroupName.TextChanged
-        ' TimeActive (10) is passed here as the field index for ResetKeyActivity. Changing the
-        ' session length would also change the index this box reports.
-        PKF.ResetKeyActivity(txbGroupName.Text, TimeActive)
+        PKF.ResetKeyActivity(txbGroupName.Text, 10)
     End Sub
 
     Private Sub txbGroupName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txbGroupName.Click
@@ -237,7 +234,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub btnSinfoMember_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSinfoMember.Click
-        Dim toolTipDisplay As New ToolTip()
         txbInfoMember.Visible = Not txbInfoMember.Visible
         If txbInfoMember.Visible Then
             txbInfoMember.BringToFront()
@@ -449,7 +445,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub btnInfo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnInfo.Click
-        Dim toolTipDisplay As New ToolTip()
         txbInfo.Visible = Not txbInfo.Visible
         If txbInfo.Visible Then
             ' The info box and the Members list share GroupBox3, and its caption follows whichever
@@ -565,12 +560,12 @@ Partial Public Class Form1
         ' TimeExpired holds a minute of the hour, not a duration. If it is still ahead in this
         ' hour, the remaining time is the plain difference.
         If TimeExpired > elapsedSpan.Minutes Then
-            Me.Text = "CYVATRA Editor BETA V1.81          BELTEREL Communications 2023        Expires in " & TimeExpired - elapsedSpan.Minutes & " Minutes" & "        " & strTCPconection
+            Me.Text = "CYVATRA Editor BETA " & VersionRelease & "          BELTEREL Communications 2023        Expires in " & TimeExpired - elapsedSpan.Minutes & " Minutes" & "        " & strTCPconection
         Else
             ' Otherwise the expiry is taken to be in the next hour. Minute 55 with TimeExpired 5
             ' shows 60 - 55 + 5 = 10. Arithmetic binds tighter than &, so the sum is worked out
             ' before it is joined into the title.
-            Me.Text = "CYVATRA Editor BETA V1.81          BELTEREL Communications 2023        Expires in " & 60 - elapsedSpan.Minutes + TimeExpired & " Minutes" & "        " & strTCPconection
+            Me.Text = "CYVATRA Editor BETA " & VersionRelease & "          BELTEREL Communications 2023        Expires in " & 60 - elapsedSpan.Minutes + TimeExpired & " Minutes" & "        " & strTCPconection
         End If
     End Sub
 

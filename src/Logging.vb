@@ -10,7 +10,7 @@ Public Class Logging
     Sub AddMainLog(ByVal inputstg As String)
         With Form1
             ' Newest line goes first, so cutting with Left keeps the newest text.
-            .txbMainLogMobileChange.Text = Now() & Chr(9) & inputstg & vbCrLf & .txbMainLogMobileChange.Text
+            .txbMainLogMobileChange.Text = Now() & vbTab & inputstg & vbCrLf & .txbMainLogMobileChange.Text
 
             ' Caps the box at 5000 characters. The oldest lines drop off the end.
             .txbMainLogMobileChange.Text = Microsoft.VisualBasic.Left(.txbMainLogMobileChange.Text, 5000)
@@ -22,7 +22,7 @@ Public Class Logging
     Sub AddAuditLog(ByVal inputstg As String)
         With Form1
             Dim PPW As New SyneVia.Psswrd
-            .txbAudit.Text = Now() & Chr(9) & PPW.GetUserName() & Chr(9) & inputstg & vbCrLf & .txbAudit.Text
+            .txbAudit.Text = Now() & vbTab & PPW.GetUserName() & vbTab & inputstg & vbCrLf & .txbAudit.Text
 
             .txbAudit.Text = Microsoft.VisualBasic.Left(.txbAudit.Text, 5000)
 
@@ -36,7 +36,7 @@ Public Class Logging
 
     Sub AddNewUpdateLog(ByVal inputstg As String)
         With Form1
-            .txbNewUpdateUser.Text = Now() & Chr(9) & inputstg & vbCrLf & .txbNewUpdateUser.Text
+            .txbNewUpdateUser.Text = Now() & vbTab & inputstg & vbCrLf & .txbNewUpdateUser.Text
 
             .txbNewUpdateUser.Text = Microsoft.VisualBasic.Left(.txbNewUpdateUser.Text, 5000)
         End With
@@ -45,7 +45,7 @@ Public Class Logging
 
     Sub AddNewGroupUpdateLog(ByVal inputstg As String)
         With Form1
-            .txbGroupLog.Text = Now() & Chr(9) & inputstg & vbCrLf & .txbGroupLog.Text
+            .txbGroupLog.Text = Now() & vbTab & inputstg & vbCrLf & .txbGroupLog.Text
 
             .txbGroupLog.Text = Microsoft.VisualBasic.Left(.txbGroupLog.Text, 5000)
 
@@ -55,7 +55,7 @@ Public Class Logging
 
     Sub AddPrintLog(ByVal inputstg As String)
         With Form1
-            .txbPrint.Text = Now() & Chr(9) & inputstg & vbCrLf & .txbPrint.Text
+            .txbPrint.Text = Now() & vbTab & inputstg & vbCrLf & .txbPrint.Text
 
             ' The print log keeps 30000 characters instead of 5000.
             .txbPrint.Text = Microsoft.VisualBasic.Left(.txbPrint.Text, 30000)

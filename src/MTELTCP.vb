@@ -23,7 +23,6 @@ Public Class MTELTCP
 
     Private Sub SendPacketList()
         Dim ZL As Integer = 0
-        Dim StagPacket As String
 
         Do
 
@@ -149,7 +148,6 @@ Public Class MTELTCP
 
 
         SendData = False
-        Dim ii As Long
         Dim byteSend() As Byte
 
         Try
@@ -186,7 +184,7 @@ Public Class MTELTCP
                         If InStr(RxBufferStg, "MDSE|") Then
                             RxBufferStg = ""
                         Else
-                            Dim PacketStg As String = GetPacket()
+                            GetPacket()
                             If InStr(RxBufferStg, ChrW(2)) = 0 Then RxBufferStg = ""
                             ' A packet whose end has not arrived yet waits for the next read.
                             If InStr(RxBufferStg, ChrW(3)) = 0 Then Exit Do
@@ -204,7 +202,6 @@ Public Class MTELTCP
 
     Public Function GetPacket() As String
         GetPacket = ""
-        Dim PartialPacketStg As String = ""
         Dim RxBufferStgLen As Integer = Len(RxBufferStg)
 
         Dim STXLoc As Integer

@@ -42,16 +42,14 @@ Public Class Processkey
         With Form1
             If .txbNewNumber.Text <> "" Then
                 AL.AddMainLog("Starting Number Change")
-                Dim myString As String = "Looking for New Number in User table [" & .txbNewNumber.Text & "]"
-                AL.AddMainLog(myString)
+                AL.AddMainLog("Looking for New Number in User table [" & .txbNewNumber.Text & "]")
 
                 ' An empty result means no user has this number, which is the only case where the
                 ' change goes ahead.
                 If AdoGroups2.GetUserfromDevice(newnumber) = "" Then
                     AL.AddMainLog("New Number NOT in User table")
 
-                    Dim myString2 As String = "Change Old number to new in User table [" & .txbNewNumber.Text & "]"
-                    AL.AddMainLog(myString2)
+                    AL.AddMainLog("Change Old number to new in User table [" & .txbNewNumber.Text & "]")
                     If AdoGroups2.ChangeUserDevice(.txbOldNumber.Text, .txbNewNumber.Text, "PagerID") Then
                         AL.AddMainLog("Finished Number Change")
                         ' The service is told only after the database change has succeeded. The
@@ -579,12 +577,10 @@ Public Class Processkey
                     If keytimer(cnt) > 500 Then
 
                         'do updates
-                        Dim numberx As Integer
-                        numberx = cnt
                         ' Disarmed before the search, so each pause in typing runs it only once.
                         keytimerstate(cnt) = 0
 
-                        Select Case numberx
+                        Select Case cnt
 
                             Case 0
                                 AdoGroups2.GetSortedUserNameNOTinMembers(.txbUserSelect.Text)

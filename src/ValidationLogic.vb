@@ -16,8 +16,7 @@ Public Class ValidationLogic
     Public rsdataGroupGUID As New ADODB.Recordset
     'Open connection to SQL database and populate name and description fields
     Public Sub UpdateUser()
-        Dim TM As Form1 = Form1
-        Dim rsdataGroup, rsdataUser As New ADODB.Recordset
+        Dim rsdataUser As New ADODB.Recordset
         'CHECK IF SQL CONNECTION IS OPEN
         ReadAllSettings()
         ' ADO state 0 is closed; an already open connection is reused rather than reopened.
@@ -45,8 +44,6 @@ Public Class ValidationLogic
                 If rsdataUser.Fields("CNumber").Value <> "" Then
                     ' A failure on one row is written to the log file and the loop goes on to the next row.
                     Try
-                        Dim Temp As String
-                        Temp = "F" & Right(rsdataUser.Fields("Region").Value & "", 1)
                         SqlQuery = "UPDATE dbo.CYVATRAUser SET Description = ? WHERE (PagerID = ?)"
                         Dim UpdateCmd As New ADODB.Command
                         UpdateCmd.ActiveConnection = MasterCon
@@ -74,7 +71,6 @@ Public Class ValidationLogic
         End If
     End Sub
     Public Sub UpdateGUID()
-        Dim TM As Form1 = Form1
         Dim rsdataGroupGUID, rsdataGroup As New ADODB.Recordset
 
 
@@ -143,7 +139,6 @@ Public Class ValidationLogic
         End If
     End Sub
     Public Sub GSearchGroupGroupName(inputstg As String)
-        Dim TM As Form1 = Form1
         'CHECK IF SQL CONNECTION IS OPEN
         If MasterCon.State = 0 Then
             ConnectDBLocal()
@@ -161,7 +156,6 @@ Public Class ValidationLogic
     ''' connection could not be opened.
     ''' </summary>
     Public Sub GetAllGroupsGUID(rsdata As ADODB.Recordset)
-        Dim TM As Form1 = Form1
         ReadAllSettings()
         'CHECK IF SQL CONNECTION IS OPEN
         If MasterCon.State = 0 Then
@@ -189,7 +183,6 @@ Public Class ValidationLogic
     End Sub
     Public Function ConnectDBLocal() As Boolean
 
-        Dim TM As Form1 = Form1
         'DONT MESS WITH ANYTHING TO DO WITH CONNECTING TO THE SQL SERVER
         Try
             MasterCon.Provider = ProviderStg
@@ -212,7 +205,6 @@ Public Class ValidationLogic
     End Function
     Public Sub ReadAllSettings()
 
-        Dim TM As Form1 = Form1
         Dim AppSettings As System.Collections.Specialized.NameValueCollection = System.Configuration.ConfigurationManager.AppSettings
 
         Try
