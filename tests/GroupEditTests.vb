@@ -1,4 +1,4 @@
-''' <summary>Jobs 18-20: groups on the Maintenance tab.</summary>
+''' <summary>Groups on the Maintenance tab.</summary>
 Public Class GroupEditTests
     Private Shared Function GroupRow(guid As String) As String
         Return String.Join(",", Column("SELECT concat_ws(' ', GroupName, Region, GroupType, IsEnabled, CAD_Verified, Activation, Special_Information, LastModifiedBy, LockedBy) AS v " &

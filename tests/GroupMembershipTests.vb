@@ -1,4 +1,4 @@
-''' <summary>Jobs 7-11: the Group Membership tab.</summary>
+''' <summary>The Group Membership tab.</summary>
 Public Class GroupMembershipTests
     Private Shared Function LockedBy(guid As String) As Object
         Return Value("SELECT LockedBy FROM dbo.CYVATRAGroup WHERE GPUID = '" & guid & "'", "LockedBy")

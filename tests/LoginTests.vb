@@ -1,4 +1,4 @@
-''' <summary>Jobs 1-6: start, finding an account, logging in, passwords, lock and debug mode.</summary>
+''' <summary>Start, finding an account, logging in, passwords, lock and debug mode.</summary>
 Public Class LoginTests
     Private Const Password As String = "Secret#1!"
 

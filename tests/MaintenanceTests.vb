@@ -1,4 +1,4 @@
-''' <summary>Job 12, the Members tab, and jobs 13-20, the Maintenance tab.</summary>
+''' <summary>The Members tab and the Maintenance tab's users and device numbers.</summary>
 Public Class MaintenanceTests
     Private Shared Sub Settle()
         WaitFor(Function() Not Form.tmrProcess.Enabled)

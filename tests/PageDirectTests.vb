@@ -1,6 +1,6 @@
 Imports System.Configuration
 
-''' <summary>Job 23: the link to PageDirect.</summary>
+''' <summary>The link to PageDirect.</summary>
 Public Class PageDirectTests
     <Fact>
     Public Sub Link_ConnectsAfterLoginSendsQueuedPacketAndClosesWithTheWindow()

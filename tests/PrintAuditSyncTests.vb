@@ -1,4 +1,4 @@
-''' <summary>Jobs 21-22, printing all groups and the audit, and 24-26, the sync routines of Form1.GV.</summary>
+''' <summary>Printing all groups, the audit, and the sync routines of Form1.GV.</summary>
 Public Class PrintAuditSyncTests
     <Fact>
     Public Sub PrintAllGroups_WritesEveryGroupWithItsMembersToTheLogFile()
